@@ -1,6 +1,5 @@
 Imports System.IO
 Imports Microsoft.VisualBasic.FileIO
-Imports System.String
 
 Partial Module Module1
 
