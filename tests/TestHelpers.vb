@@ -22,6 +22,19 @@ Module TestHelpers
     Private Function mono_runtime_set_main_args(ByVal argc As Integer, ByVal argv As String()) As Integer
     End Function
 
+    ''' <summary>
+    ''' The arguments as the system hands them to a program, quotes taken off; answers are reset.
+    ''' </summary>
+    Private Sub SetCommandLine(ByVal argv As String())
+        mono_runtime_set_main_args(argv.Length, argv)
+        Answers.Clear()
+        Shown.Clear()
+        If Clock Is Nothing Then
+            Clock = New Timer With {.Interval = 50}
+            Clock.Start()
+        End If
+    End Sub
+
     Function Be() As Bokisexpress.My.MyProject.MyForms
         Return Bokisexpress.My.MyProject.Forms
     End Function
@@ -30,20 +43,23 @@ Module TestHelpers
     ''' Bokis Express's start: a fresh Form1 default instance shown with the given command line.
     ''' </summary>
     Sub StartBokis(ByVal ParamArray args As String())
-        Dim argv As New List(Of String) From {"Bokisexpress.exe"}
-        argv.AddRange(args)
-        mono_runtime_set_main_args(argv.Count, argv.ToArray())
-        Answers.Clear()
-        Shown.Clear()
-        If Clock Is Nothing Then
-            Clock = New Timer With {.Interval = 50}
-            Clock.Start()
-        End If
+        SetCommandLine({"Bokisexpress.exe"}.Concat(args).ToArray())
         Be.Form1 = Nothing
         Be.Form1.Show()
         Application.DoEvents()
         exportfil = "true"
     End Sub
+
+    ''' <summary>
+    ''' BokisPad's start, as Bokis Express's Shell gives it: bokispad.exe "file".
+    ''' </summary>
+    Function StartPad(ByVal file As String) As Bokispad.Form1
+        SetCommandLine({"bokispad.exe", file})
+        Bokispad.My.MyProject.Forms.Form1 = Nothing
+        Bokispad.My.MyProject.Forms.Form1.Show()
+        Application.DoEvents()
+        Return Bokispad.My.MyProject.Forms.Form1
+    End Function
 
     ''' <summary>
     ''' An empty folder for the books, and no settings left in applicationdatapath.
