@@ -80,4 +80,18 @@ Public Class BokisexpressTests
         Assert.Equal(-400, konto(1920).akt_saldo)
         Assert.Equal("FIRMA AB", Trim(Be.Form1.Label6.Text))
     End Sub
+
+    <Fact>
+    Public Sub VerktygShowsTheChecksAsTheSettingFilesStand()
+        Clean()
+        StartBokis()
+        Click(Be.Form1.BackupToolStripMenuItem)
+        Assert.True(Be.Form1.BackupToolStripMenuItem.Checked)
+        IO.File.Delete(applicationdatapath & "\Backup.txt")
+        IO.File.WriteAllText(applicationdatapath & "\Datum.txt", "")
+        Click(Be.Form1.VerktygToolStripMenuItem)
+        Assert.False(Be.Form1.BackupToolStripMenuItem.Checked)
+        Assert.True(Be.Form1.RensaDatumToolStripMenuItem.Checked)
+        Assert.True(RensaDatum)
+    End Sub
 End Class

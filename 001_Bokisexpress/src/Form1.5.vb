@@ -310,6 +310,15 @@ Fel:
 
     End Sub
     ''' <summary>
+    ''' Backup.txt and Datum.txt may have been deleted or made by hand, so the two checks are set
+    ''' from the files each time the menu opens, as at the start.
+    ''' </summary>
+    Private Sub VerktygToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerktygToolStripMenuItem.Click
+        BackupToolStripMenuItem.Checked = My.Computer.FileSystem.FileExists(applicationdatapath & "\Backup.txt")
+        RensaDatum = My.Computer.FileSystem.FileExists(applicationdatapath & "\Datum.txt")
+        RensaDatumToolStripMenuItem.Checked = RensaDatum
+    End Sub
+    ''' <summary>
     ''' The setting is the presence of Backup.txt alone, not its contents. The menu check mirrors
     ''' it.
     ''' </summary>
