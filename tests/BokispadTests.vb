@@ -7,7 +7,7 @@ Public Class BokispadTests
         NewBook("visa.bok")
         Click(Be.Form1.Button3)
         Click(Be.Form1.Button1)
-        Click(Be.Form1.SaldolistaToolStripMenuItem)
+        Report(Be.Form1.SaldolistaToolStripMenuItem, "Saldo.txt")
         Dim pad = StartPad(applicationdatapath & "\Saldo.txt")
         Assert.Contains("SALDOLISTA FÖR FIRMA AB", pad.TextBox1.Text)
         Assert.Contains("1920 BANK", pad.TextBox1.Text)

@@ -27,12 +27,23 @@ Module TestHelpers
     ''' </summary>
     Private Sub SetCommandLine(ByVal argv As String())
         mono_runtime_set_main_args(argv.Length, argv)
+        Listen()
+    End Sub
+
+    Sub Listen()
         Answers.Clear()
         Shown.Clear()
         If Clock Is Nothing Then
             Clock = New Timer With {.Interval = 50}
             Clock.Start()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Raises a control's event as Windows Forms does, e.g. Raise(box, "OnEnter", EventArgs.Empty).
+    ''' </summary>
+    Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
     End Sub
 
     Function Be() As Bokisexpress.My.MyProject.MyForms
@@ -47,7 +58,6 @@ Module TestHelpers
         Be.Form1 = Nothing
         Be.Form1.Show()
         Application.DoEvents()
-        exportfil = "true"
     End Sub
 
     ''' <summary>
@@ -114,6 +124,28 @@ Module TestHelpers
         item.PerformClick()
         Application.DoEvents()
     End Sub
+
+    ''' <summary>
+    ''' A book with two vouchers: the Guide's example, and a sale of 1000 plus 250 in VAT.
+    ''' </summary>
+    Function BookWithVouchers(ByVal name As String) As String
+        Dim path = NewBook(name)
+        Click(Be.Form1.Button3)
+        Click(Be.Form1.Button1)
+        Book(Mid(DateString, 9, 2) & "0110", "FAKTURA 1", "1920 BANK", "1250,00+", "3000 INTÄKTER", "1000,00-", "2610 UTGÅENDE MOMS", "250,00-")
+        Return path
+    End Function
+
+    ''' <summary>
+    ''' Runs a list or report from its menu and gives back the file it wrote in applicationdatapath.
+    ''' The viewer is the harmless true, as the test host has no BokisPad on its PATH.
+    ''' </summary>
+    Function Report(ByVal item As ToolStripMenuItem, ByVal file As String) As String
+        exportfil = "true"
+        If IO.File.Exists(applicationdatapath & "\" & file) Then IO.File.Delete(applicationdatapath & "\" & file)
+        Click(item)
+        Return IO.File.ReadAllText(applicationdatapath & "\" & file)
+    End Function
 
     Private Sub Clock_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Clock.Tick
         Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(o) o.Visible AndAlso o.Modal)
