@@ -167,6 +167,7 @@ Public Class JobTests
         Assert.Contains("KONTOUTDRAG 1920 BANK FÖR FIRMA AB", utdrag)
         Assert.Matches("FAKTURA 1 +1250,00\+ +850,00\+", utdrag)
         Assert.DoesNotContain("KONTOUTDRAG 3000", utdrag)
+        Assert.True(Be.Form1.Enabled)
 
         Answers.Enqueue(New Action(Of Form)(Sub(f)
                                                 Be.Form4.ListBox1.SelectedItem = "SAMTLIGA KONTON"
