@@ -93,5 +93,7 @@ Public Class BokisexpressTests
         Assert.False(Be.Form1.BackupToolStripMenuItem.Checked)
         Assert.True(Be.Form1.RensaDatumToolStripMenuItem.Checked)
         Assert.True(RensaDatum)
+        Click(Be.Form1.KalkylatornToolStripMenuItem)
+        Assert.Contains("Bokis Express hittar inte kalkylatorn som följde med din Windowsinstallation. Kontrollera att den är rätt installerad på din dator.", Shown)
     End Sub
 End Class
