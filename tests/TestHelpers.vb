@@ -74,14 +74,13 @@ Module TestHelpers
     ''' <summary>
     ''' An empty folder for the books, and no settings left in applicationdatapath.
     ''' </summary>
-    Function Clean() As String
+    Sub Clean()
         For Each f In {"Recent.txt", "Exportfil.txt", "Backup.txt", "Datum.txt"}
             If IO.File.Exists(applicationdatapath & "\" & f) Then IO.File.Delete(applicationdatapath & "\" & f)
         Next
         If IO.Directory.Exists(Folder) Then IO.Directory.Delete(Folder, True)
         IO.Directory.CreateDirectory(Folder)
-        Return Folder
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Arkiv > Ny bokföring after a clean start, then Spara bokföring som: the chart of
