@@ -34,12 +34,31 @@ Public Class BokispadTests
     End Sub
 
     <Fact>
-    Public Sub PrintingLaysALongTextOutOverSeveralPages()
+    Public Sub PrintingLaysALongTextOutOverSeveralPagesAtOneScale()
         Dim pad = StartPad("")
         pad.TextBox1.Text = String.Join(vbCrLf, Enumerable.Range(1, 150).Select(Function(i) "RAD " & i))
-        Dim controller As New System.Drawing.Printing.PreviewPrintController
+        Dim controller As New OneGraphicsPrintController
         pad.PrintDocument1.PrintController = controller
         pad.PrintDocument1.Print()
-        Assert.True(controller.GetPreviewPageInfo().Length > 1)
+        Assert.True(controller.Scales.Count > 1)
+        Assert.All(controller.Scales, Sub(s) Assert.Equal(controller.Scales(0), s))
     End Sub
+
+    ''' <summary>
+    ''' Hands every page the same Graphics, as Mono's printing through CUPS does, and keeps the
+    ''' scale that each page was drawn at.
+    ''' </summary>
+    Private Class OneGraphicsPrintController
+        Inherits System.Drawing.Printing.PrintController
+        Private ReadOnly Page As Drawing.Graphics = Drawing.Graphics.FromImage(New Drawing.Bitmap(850, 1100))
+        Public ReadOnly Scales As New List(Of Single)
+
+        Public Overrides Function OnStartPage(document As Drawing.Printing.PrintDocument, e As Drawing.Printing.PrintPageEventArgs) As Drawing.Graphics
+            Return Page
+        End Function
+
+        Public Overrides Sub OnEndPage(document As Drawing.Printing.PrintDocument, e As Drawing.Printing.PrintPageEventArgs)
+            Scales.Add(Page.Transform.Elements(0))
+        End Sub
+    End Class
 End Class

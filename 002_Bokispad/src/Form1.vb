@@ -46,8 +46,9 @@ Public Class Form1
         Dim hojd As Single = TextBox1.Font.GetHeight(e.Graphics)
         Dim y As Single = e.MarginBounds.Top
 
-        ' Mono's printing through CUPS draws a page unit as a point, not as a hundredth of an inch.
-        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not TypeOf PrintDocument1.PrintController Is System.Drawing.Printing.PreviewPrintController Then e.Graphics.ScaleTransform(0.72F, 0.72F)
+        ' Mono's printing through CUPS draws a page unit as a point, not as a hundredth of an inch,
+        ' and hands every page the same Graphics, so the scale is set anew, not multiplied.
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not TypeOf PrintDocument1.PrintController Is System.Drawing.Printing.PreviewPrintController Then e.Graphics.Transform = New System.Drawing.Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
 
         Do While rad < rader.Length AndAlso y + hojd <= e.MarginBounds.Bottom
             e.Graphics.DrawString(rader(rad), TextBox1.Font, System.Drawing.Brushes.Black, e.MarginBounds.Left, y)
