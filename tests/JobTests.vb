@@ -104,6 +104,9 @@ Public Class JobTests
         Assert.Equal("100,50+", Be.Form1.myTextBoxArray(0).Text)
         Raise(Be.Form1.myTextBoxArray(1), "OnEnter", EventArgs.Empty)
         Assert.Equal("100,50" & Chr(150), Be.Form1.myTextBoxArray(1).Text)
+        Be.Form1.myTextBoxArray(1).Text = "30,00-"
+        Raise(Be.Form1.myTextBoxArray(1), "OnEnter", EventArgs.Empty)
+        Assert.Equal("100,50" & Chr(150), Be.Form1.myTextBoxArray(1).Text)
         Be.Form1.TextBox3.Text = "GU"
         Raise(Be.Form1.TextBox3, "OnKeyUp", New KeyEventArgs(Keys.U))
         Assert.Equal("GUIDE EXEMPEL", Be.Form1.TextBox3.Text)

@@ -179,10 +179,11 @@ Partial Public Class Form1
 
         For i As Integer = 0 To 9
             If myTextBox.Name = myTextBoxArray(i).Name Then
-                ' The entered box receives the negated sum of all rows, so the voucher balances.
-                ' For example, rows of 100,00 and -30,00 fill an empty third box with -70,00.
+                ' The entered box receives the negated sum of the other rows, so the voucher
+                ' balances. For example, rows of 100,00 and -30,00 fill an empty third box with
+                ' -70,00, and turn -30,00 in the second box into -100,00 when the third is empty.
                 ' Differences under 0.005 count as balanced.
-                If Math.Abs(0 - summa) > 0.005 Then myTextBoxArray(i).Text = ValToSal(0 - summa, "#######0.00")
+                If Math.Abs(0 - summa) > 0.005 Then myTextBoxArray(i).Text = ValToSal(SalToVal(myTextBoxArray(i).Text) - summa, "#######0.00")
 
             End If
         Next i

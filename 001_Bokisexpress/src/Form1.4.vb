@@ -65,7 +65,7 @@ Partial Public Class Form1
         End If
         ' This catches number settings under which SalToVal misreads "99999999,99+". It runs
         ' before anything is written, so a voucher is never booked with misread amounts.
-        If (SalToVal("99999999,99+") - 99999999.99) > 0.001 Then
+        If Math.Abs(SalToVal("99999999,99+") - 99999999.99) > 0.001 Then
             MsgBox("Ändra datorns inställningar av tal till standard.", vbCritical, "Felmeddelande")
             Exit Sub
         End If
@@ -136,7 +136,7 @@ Partial Public Class Form1
             If olduk = MsgBoxResult.No Then
                 ' Repeats until the user picks a name that does not exist yet, or cancels.
                 Do
-                    SaveFileDialog1.InitialDirectory = Mid(bokfil, 1, InStrRev(bokfil, "\") + 1)
+                    SaveFileDialog1.InitialDirectory = Mid(bokfil, 1, InStrRev(bokfil, "\"))
                     SaveFileDialog1.FileName = Mid(bokfil, InStrRev(bokfil, "\") + 1)
                     If SaveFileDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
                 Loop While My.Computer.FileSystem.FileExists(SaveFileDialog1.FileName)

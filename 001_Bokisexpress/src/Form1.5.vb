@@ -172,8 +172,8 @@ Fel:
                 ' This asks again until a name that does not exist yet is chosen. Cancel leaves
                 ' without writing anything.
                 Do
-                    SaveFileDialog1.InitialDirectory = Mid(fil, 1, InStrRev(bokfil, "\") + 1)
-                    SaveFileDialog1.FileName = Mid(fil, InStrRev(bokfil, "\") + 1)
+                    SaveFileDialog1.InitialDirectory = Mid(fil, 1, InStrRev(fil, "\"))
+                    SaveFileDialog1.FileName = Mid(fil, InStrRev(fil, "\") + 1)
                     If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
                 Loop Until My.Computer.FileSystem.FileExists(SaveFileDialog1.FileName) = False
                 fil = SaveFileDialog1.FileName

@@ -37,6 +37,7 @@ Public Class Form3
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim vald_saldo As Double   'spara för att kunna gå tillbaka om fel
         Dim vald_ing_saldo As Double ' -"-
+        Dim vald_namn As String ' -"-
 
         vald_saldo = 0.0#
         vald_ing_saldo = 0.0#
@@ -67,8 +68,6 @@ Public Class Form3
             End If
             Dim kontonamn As String = Trim(Mid(ComboBox1.Text, 5))
 
-            ' The name is saved before the amount checks, so it stays changed when they exit.
-            konto(kontonr).namn = kontonamn
             If Me.TextBox1.Text = "" Then
                 MsgBox("Ingående saldo måste anges.")
                 Exit Sub
@@ -94,7 +93,10 @@ Public Class Form3
                 MsgBox("Felaktig beloppangivelse! Saldo < 1 miljard tillåtet. ", MsgBoxStyle.Exclamation, "Felmeddelande")
                 Exit Sub
             End If
-            ' Only KontoPut is covered by this handler.
+            ' The name is saved only once the amounts are accepted. Only KontoPut is covered by
+            ' this handler, which puts the old name and balances back.
+            vald_namn = konto(kontonr).namn
+            konto(kontonr).namn = kontonamn
             On Error GoTo Badinput
 
 
@@ -107,6 +109,9 @@ Public Class Form3
 
 Badinput:
 
+            konto(kontonr).namn = vald_namn
+            konto(kontonr).akt_saldo = vald_saldo
+            konto(kontonr).ing_saldo = vald_ing_saldo
             MsgBox("Felaktig inmatning!", MsgBoxStyle.Exclamation, "Felmeddelande")
             Exit Sub
 

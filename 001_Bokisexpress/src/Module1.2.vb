@@ -87,7 +87,7 @@ Fel:
         ' Amounts are clamped to 99999999.99 in either sign.
         If Math.Abs(Val(dectal)) > 99999999.99 Then
             MsgBox("Belopp mindre än 100 miljoner kan bokföras. Programmet justerar beloppet.", MsgBoxStyle.Critical, "Felmeddelande")
-            dectal = "99999999.99"
+            If Val(dectal) < 0 Then dectal = "-99999999.99" Else dectal = "99999999.99"
         End If
 
         ' A comma is turned into a point because Val reads only a point, so "12,50" becomes 12.5.
@@ -283,6 +283,7 @@ Fel:
 
 Fel:
 
+        If ver <> 0 Then FileClose(ver) ' FileClose(0) would close the ledger too.
         MsgBox("Ett oväntat fel uppstod vid generering av verifikationslista.", MsgBoxStyle.Critical, "Felmeddelande")
 
     End Sub
@@ -318,6 +319,7 @@ Fel:
         Exit Sub
 
 Fel:
+        If konton <> 0 Then FileClose(konton) ' FileClose(0) would close the ledger too.
         MsgBox("Ett oväntat fel uppstod vid generering av kontolista.", MsgBoxStyle.Critical, "Felmeddelande")
 
     End Sub

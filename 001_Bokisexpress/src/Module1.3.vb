@@ -63,6 +63,7 @@ Partial Module Module1
 ' Any error in the report jumps here, including a failure to start the viewer.
 Felhantering:
 
+        If r <> 0 Then FileClose(r) ' FileClose(0) would close the ledger too.
         MsgBox("Ett oväntat fel uppstod vid generering av saldolista.", MsgBoxStyle.Critical, "Felmeddelande")
 
     End Sub
@@ -120,6 +121,7 @@ Felhantering:
 
 Felhantering:
 
+        If r <> 0 Then FileClose(r) ' FileClose(0) would close the ledger too.
         MsgBox("Ett oväntat fel uppstod vid generering av momsrapport.", MsgBoxStyle.Critical, "Felmeddelande")
 
     End Sub
@@ -266,6 +268,7 @@ Felhantering:
 
 Felhantering:
 
+        If r <> 0 Then FileClose(r) ' FileClose(0) would close the ledger too.
         MsgBox("Ett oväntat fel uppstod vid generering av balansrapport.", MsgBoxStyle.Critical, "Felmeddelande")
 
     End Sub

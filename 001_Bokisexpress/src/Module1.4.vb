@@ -478,6 +478,7 @@ Partial Module Module1
 ' sees the generic message.
 FEL:
 
+        If i <> 0 Then FileClose(i) ' FileClose(0) would close the ledger too.
         MsgBox("Ett oväntat fel uppstod vid generering av balansrapport.", MsgBoxStyle.Critical, "Felmeddelande")
 
     End Sub

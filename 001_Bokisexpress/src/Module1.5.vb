@@ -171,6 +171,7 @@ Partial Module Module1
     processid = Shell(exportfil & " " & Chr(34) & applicationdatapath & "\Resultat.txt" & Chr(34), 1) 'vbNormalFocus = 1
     Exit Sub
 fel:
+    If f1 <> 0 Then FileClose(f1) ' FileClose(0) would close the ledger too.
     MsgBox("Ett oväntat fel uppstod vid generering av resultatrapport.", MsgBoxStyle.Critical, "Felmeddelande")
   End Sub
 

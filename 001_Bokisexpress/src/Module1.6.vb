@@ -269,6 +269,7 @@ Partial Module Module1
 
       Exit Sub
 Fel: MsgBox("Ett oväntat fel uppstod vid generering av resultatrapport.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Felmeddelande")
+      If utfil <> 0 Then FileClose(utfil) ' FileClose(0) would close the ledger too.
       Exit Sub
 999: MsgBox("Oväntat fel uppstod när rapporten skulle exporteras till kalkylprogrammet.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Felmeddelande")
    End Sub

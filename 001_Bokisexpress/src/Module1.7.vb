@@ -76,6 +76,7 @@ Partial Module Module1
 
 felmeddelande:
 
+        If utdragfil <> 0 Then FileClose(utdragfil) ' FileClose(0) would close the ledger too.
         MsgBox("Ett oväntat fel uppstod vid generering av kontoutdrag.", MsgBoxStyle.Critical, "Felmeddelande")
 
     End Sub
@@ -203,7 +204,7 @@ felmeddelande:
                     Next kontopos
                 Next verifiknummer_cnt
                 ' The tolerance absorbs rounding in the Double sums.
-                If Math.Abs(Math.Abs(start_saldo) - Math.Abs(konto(konton_cnt).akt_saldo)) > 0.001 Then
+                If Math.Abs(start_saldo - konto(konton_cnt).akt_saldo) > 0.001 Then
                     'fel
                     MsgBox("Bokföringsboken du försöker öppna är skadad och kan inte läsas av Bokis Express. Av säkerhetsskäl avslutas nu programmet.", MsgBoxStyle.Critical, "Felmeddelande")
                     'ta bort filen från recentfil

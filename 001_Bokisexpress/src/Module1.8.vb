@@ -370,6 +370,7 @@ Partial Module Module1
         FileClose(fn)
         Exit Sub
 Fel:
+        FileClose(fn)
         MsgBox("Ett oväntat fel uppstod vid generering av egen rapport.", MsgBoxStyle.Critical, "Felmeddelande")
     End Sub
 

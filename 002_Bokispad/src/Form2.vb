@@ -46,9 +46,9 @@ Public Class Form2
             End If
         Next
 
-        ' The loop leaves x at slut + 1 only when no match ended it early, so this marks a
-        ' finished pass.
-        If x = orig - sok + 2 Then
+        ' The loop leaves x past slut only when no match ended it early, or when it did not run
+        ' at all, so this marks a finished pass.
+        If x > slut Then
             Button1.Text = "Sök"
             Me.Visible = False
             Cursor.Current = Cursors.Default
