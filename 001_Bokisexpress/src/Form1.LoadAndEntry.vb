@@ -213,9 +213,8 @@ Partial Public Class Form1
         For i As Integer = 0 To 9
             If myComboBox.Name = myComboBoxArray(i).Name Then
                 If myComboBoxArray(i).Text = "" Then Exit Sub
-                ' Key codes 8 and 46 are Backspace and Delete; completing here would undo the
-                ' user's erasing.
-                If e.KeyValue = 8 Or e.KeyValue = 46 Then Exit Sub
+                ' Completing on Backspace or Delete would undo the user's erasing.
+                If e.KeyValue = Keys.Back Or e.KeyValue = Keys.Delete Then Exit Sub
 
                 typedText = Trim(myComboBoxArray(i).Text)
                 x = 1000

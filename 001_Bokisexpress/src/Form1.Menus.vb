@@ -59,13 +59,11 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub VerifikationslistaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles VerifikationslistaToolStripMenuItem.Click
-        Dim Tomvalv As Short
         If bokfil = "" Then
             MsgBox("Bokföringsboken har inget namn. Välj Spara bokföring som... under Arkiv i menyn och ge den ett namn.", MsgBoxStyle.Critical, "Felmeddelande")
             Exit Sub
         End If
-        Tomvalv = 1
-        Verifikationslista(Tomvalv)
+        Verifikationslista(1)
         Cursor = Cursors.Default
     End Sub
     Private Sub KontolistaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles KontolistaToolStripMenuItem.Click
@@ -130,11 +128,10 @@ Partial Public Class Form1
         MsgBox(ProgrameName.Substring(0, 5) & " " & Trim(ProgrameName).Substring(5) & " Version " & Trim(ProgrameVersion) & vbCr & vbCr & "All användning av detta program sker på egen risk! " & vbCr & "Information om licensavgiften finns i handboken. " & vbCr & vbCr & "© " & Trim(ProgrameCopyright), MsgBoxStyle.Information, "Om programmet")
     End Sub
     Private Sub KalkylatornToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KalkylatornToolStripMenuItem.Click
-        Dim x As Object = ""
         ' If Calc.exe cannot be started, Shell raises an error and the message below is shown
         ' instead.
         On Error GoTo Fel
-        x = Shell("Calc.exe", 1, False)
+        Shell("Calc.exe", AppWinStyle.NormalFocus, False)
         Exit Sub
 Fel:
         MsgBox("Bokis Express hittar inte kalkylatorn som följde med din Windowsinstallation. Kontrollera att den är rätt installerad på din dator.", MsgBoxStyle.Information, "Meddelande")
@@ -227,9 +224,7 @@ Fel:
         ' Deklarera variabler
         Dim Svar As MsgBoxResult
         Dim a, b, c As Integer
-        Dim used(10000) As Object
         Dim found As Boolean = False
-        Dim length As Integer
         ' Kontrollera att en fil är öppen
         If bokfil = "" Then
             MsgBox("Bokföringsboken har inget namn. Välj Spara bokföring som... under Arkiv i menyn och ge den ett namn.", MsgBoxStyle.Critical, "Felmeddelande")
@@ -289,16 +284,14 @@ Fel:
         ' Random-mode record numbers depend on the record length. The file is reopened at the
         ' account record length so that account a is written to record a.
         FileClose(FileNum)
-        length = Len(konto(1000))
-        FileOpen(FileNum, bokfil, OpenMode.Random, , , length)
+        FileOpen(FileNum, bokfil, OpenMode.Random, , , Len(konto(1000)))
         For a = 1000 To 9999
             FilePut(FileNum, konto(a), a)
         Next a
         FileClose(FileNum)
         ' The file is reopened at the voucher record length, which is the length the other ledger
         ' code reads it with.
-        length = Len(verifikation)
-        FileOpen(FileNum, bokfil, OpenMode.Random, , , length)
+        FileOpen(FileNum, bokfil, OpenMode.Random, , , Len(verifikation))
         UpdateComboBoxes()
         Cursor = Cursors.Default
         MsgBox("Kontolistan är rensad. Kontrollera med en saldolista att allt stämmer.", MsgBoxStyle.Information, "Rensa kontolistan")

@@ -141,8 +141,7 @@ Badinput:
     Private Sub ComboBox1_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ComboBox1.KeyUp
         If ComboBox1.Text = "" Then Exit Sub
         Dim tempstring As String = Trim(ComboBox1.Text)
-        'backspace 8, delete 46
-        If e.KeyValue = 8 Or e.KeyValue = 46 Then Exit Sub
+        If e.KeyValue = Keys.Back Or e.KeyValue = Keys.Delete Then Exit Sub
         Dim i As Integer
         For i = 1000 To 2999
             If Mid(i.ToString, 1, Len(Me.ComboBox1.Text)) = Me.ComboBox1.Text And (Trim(konto(i).namn)) <> "" Then

@@ -11,7 +11,6 @@ Partial Module Module1
             SetAttr(applicationdatapath & "\Utdrag.txt", vbNormal)
         End If
 
-        Dim ctr As Object
         Dim kontoname As String
         Dim utdragfil As Integer = FreeFile()
         FileOpen(utdragfil, applicationdatapath & "\Utdrag.txt", OpenMode.Output, , , 32767)
@@ -38,7 +37,6 @@ Partial Module Module1
                 ' formatted text must not be longer than 13.
                 PrintLine(utdragfil, TAB(57), Space(13 - Len(ValToSal(konto(k1).ing_saldo, "########0.00"))) + ValToSal(konto(k1).ing_saldo, "########0.00"))
 
-                Dim length As Integer
                 Dim verifiknummer_cnt, kontopos As Object
 
                 ' The shared ledger handle is reopened with the voucher record length so that
@@ -46,8 +44,7 @@ Partial Module Module1
                 ' statement.
                 FileClose(FileNum)
                 FileNum = FreeFile()
-                length = Len(verifikation)
-                FileOpen(FileNum, bokfil, OpenMode.Random, , , length)
+                FileOpen(FileNum, bokfil, OpenMode.Random, , , Len(verifikation))
                 For verifiknummer_cnt = 1 To verifikationsnummer - 1
                     ' Voucher n is stored at record n + 2290, counted in units of
                     ' Len(verifikation).
@@ -70,7 +67,7 @@ Partial Module Module1
         FileClose(utdragfil)
 
         ' The path is quoted so that it survives spaces when passed to the viewer.
-        ctr = Shell(exportfil & " """ & applicationdatapath & "\Utdrag.txt""", AppWinStyle.NormalFocus)
+        Shell(exportfil & " """ & applicationdatapath & "\Utdrag.txt""", AppWinStyle.NormalFocus)
 
         Exit Sub
 
@@ -156,10 +153,8 @@ felmeddelande:
     ''' </summary>
     Sub integritetskontrollera()
 
-        Dim konton_cnt, verifiknummer_cnt, kontopos, length As Integer
+        Dim konton_cnt, verifiknummer_cnt, kontopos As Integer
         Dim start_saldo As Double
-
-        length = Len(verifikation)
 
         For verifiknummer_cnt = 1 To verifikationsnummer - 1
             FileGet(FileNum, verifikation, verifiknummer_cnt + 2290)

@@ -11,15 +11,11 @@ Partial Module Module1
     Public Sub BalansrapportNy()
 
         Dim i As Integer
-        Dim j, k As Short
-        Dim retur, dummy As Object
+        Dim k As Short
 
         Dim resultat As Double
         Dim summasumma, summa As Double
-        Dim datumintervallstart, datumintervallslut As Double
 
-        j = 0
-        dummy = ""
         summa = 0
         summasumma = 0
 
@@ -470,7 +466,7 @@ Partial Module Module1
 
         ' The path is wrapped in quotes so that a folder name containing spaces reaches the viewer
         ' as a single argument.
-        retur = Shell(exportfil & " """ & applicationdatapath & "\Balans.txt""", AppWinStyle.NormalFocus)
+        Shell(exportfil & " """ & applicationdatapath & "\Balans.txt""", AppWinStyle.NormalFocus)
 
         Exit Sub
 

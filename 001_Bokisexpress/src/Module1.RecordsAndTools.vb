@@ -168,11 +168,9 @@ Partial Module Module1
     ''' </summary>
     Public Sub MakeKontoplan(ByVal bokfil As String)
         Dim i As Short
-        Dim len0 As Short
 
         FileClose(FileNum)
-        len0 = Len(konto(1000))
-        FileOpen(FileNum, bokfil, OpenMode.Random, , , len0)
+        FileOpen(FileNum, bokfil, OpenMode.Random, , , Len(konto(1000)))
 
         i = 1000
         konto(i).namn = "IM ANL.TILLG"
@@ -339,10 +337,9 @@ Partial Module Module1
 
         'Filer skapade
 
-        len0 = Len(verifikation) 'För säkerhets skull
         ' Left open with the voucher record length, so voucher reads work after the accounts have
         ' been created.
-        FileOpen(FileNum, bokfil, OpenMode.Random, , , len0)
+        FileOpen(FileNum, bokfil, OpenMode.Random, , , Len(verifikation)) 'För säkerhets skull
         UpdateComboBoxes()
     End Sub
 

@@ -10,7 +10,6 @@ Partial Module Module1
     Dim kontonr As Short
     Dim f1 As Integer
     Dim sum1, total As Double
-    Dim processid As Object
     ' The report is only built when kontointervall() returns True.
     If Not kontointervall() Then
       Exit Sub
@@ -168,7 +167,7 @@ Partial Module Module1
     PrintLine(f1)
     PrintLine(f1)
     FileClose(f1)
-    processid = Shell(exportfil & " " & Chr(34) & applicationdatapath & "\Resultat.txt" & Chr(34), 1) 'vbNormalFocus = 1
+    Shell(exportfil & " " & Chr(34) & applicationdatapath & "\Resultat.txt" & Chr(34), AppWinStyle.NormalFocus)
     Exit Sub
 fel:
     If f1 <> 0 Then FileClose(f1) ' FileClose(0) would close the ledger too.

@@ -7,14 +7,12 @@ Partial Module Module1
    ''' </summary>
    Public Sub ResultatrapportNy()
       Dim rad As Short
-      Dim processId As Object
       Dim BOKFÖRT_RESULTAT As Double
       Dim REDOVISAT_RESULTAT As Double
       Dim utfil As Integer
 
 
       rad = 0
-      processId = ""
 
       On Error GoTo 999
 
@@ -262,7 +260,7 @@ Partial Module Module1
          ' report.
          FileClose(utfil)
          'Öppna filen med lämpligt kalkylprogram
-         processId = Shell(exportfil & " """ & applicationdatapath & "\Resultat.txt""", AppWinStyle.NormalFocus)
+         Shell(exportfil & " """ & applicationdatapath & "\Resultat.txt""", AppWinStyle.NormalFocus)
       Else
          MsgBox("Inga verifikationer har bokförts.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Meddelande")
       End If

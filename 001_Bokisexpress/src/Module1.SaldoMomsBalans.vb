@@ -56,7 +56,7 @@ Partial Module Module1
 
         ' The path is quoted so a data folder containing spaces reaches the viewer as one
         ' argument.
-        Dim protokollfel1 = Shell(exportfil & " """ & applicationdatapath & "\Saldo.txt""", AppWinStyle.NormalFocus)
+        Shell(exportfil & " """ & applicationdatapath & "\Saldo.txt""", AppWinStyle.NormalFocus)
 
         Exit Sub
 
@@ -116,7 +116,7 @@ Felhantering:
         Next
 
         FileClose(r)
-        Dim protokollfel4 = Shell(exportfil & " """ & applicationdatapath & "\Moms.txt""", AppWinStyle.NormalFocus)
+        Shell(exportfil & " """ & applicationdatapath & "\Moms.txt""", AppWinStyle.NormalFocus)
         Exit Sub
 
 Felhantering:
@@ -262,7 +262,7 @@ Felhantering:
         PrintLine(r)
 
         FileClose(r)
-        Dim protokollfel3 = Shell(exportfil & " """ & applicationdatapath & "\Balans.txt""", AppWinStyle.NormalFocus)
+        Shell(exportfil & " """ & applicationdatapath & "\Balans.txt""", AppWinStyle.NormalFocus)
 
         Exit Sub
 

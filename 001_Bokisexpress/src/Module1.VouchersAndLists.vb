@@ -254,8 +254,7 @@ Fel:
         PrintLine(ver, Tab(2), New String("-", 68))
 
         FileNum = FreeFile()
-        Dim lngVerificationLen As Integer = Len(verifikation)
-        FileOpen(FileNum, bokfil, OpenMode.Random, , , lngVerificationLen)
+        FileOpen(FileNum, bokfil, OpenMode.Random, , , Len(verifikation))
 
         Dim AA As Object
         For AA = first To verifikationsnummer - 1
@@ -277,8 +276,7 @@ Fel:
 
         FileClose(ver)
 
-        Dim int As Object
-        int = Shell(exportfil & " """ & applicationdatapath & "\Ver.txt""", AppWinStyle.NormalFocus)
+        Shell(exportfil & " """ & applicationdatapath & "\Ver.txt""", AppWinStyle.NormalFocus)
         Exit Sub
 
 Fel:
@@ -293,8 +291,6 @@ Fel:
         On Error GoTo Fel
 
         Form1.Cursor = Cursors.WaitCursor
-
-        Dim int As Object
 
         If My.Computer.FileSystem.FileExists(applicationdatapath & "\Konto.txt") Then SetAttr(applicationdatapath & "\Konto.txt", FileAttribute.Normal)
 
@@ -315,7 +311,7 @@ Fel:
         Next
 
         FileClose(konton)
-        int = Shell(exportfil & " """ & applicationdatapath & "\Konto.txt""", AppWinStyle.NormalFocus)
+        Shell(exportfil & " """ & applicationdatapath & "\Konto.txt""", AppWinStyle.NormalFocus)
         Exit Sub
 
 Fel:
