@@ -5,20 +5,20 @@ Partial Public Class Form1
 
     Private Sub ExporteraTillToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExporteraTillToolStripMenuItem.Click
         Dim filedata As Integer
-        Dim a As MsgBoxResult
+        Dim svar As MsgBoxResult
         ' Only the two known viewer names toggle here. Any other stored value is reset to
         ' bokispad.exe without asking.
         If exportfil = "bokispad.exe" Then
-            a = MsgBox("Listor, utdrag och rapporter exporteras nu till Bokis Express eget visningsprogram, BokisPad Express. Du kan också välja att exportera till Anteckningar (NotePad). Vill du välja Anteckningar?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Val av exportfil")
-            If a = MsgBoxResult.Cancel Then Exit Sub
-            If a = MsgBoxResult.Yes Then
+            svar = MsgBox("Listor, utdrag och rapporter exporteras nu till Bokis Express eget visningsprogram, BokisPad Express. Du kan också välja att exportera till Anteckningar (NotePad). Vill du välja Anteckningar?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Val av exportfil")
+            If svar = MsgBoxResult.Cancel Then Exit Sub
+            If svar = MsgBoxResult.Yes Then
                 exportfil = "notepad.exe"
                 MsgBox("Du har valt Anteckningar. I Anteckningar måste du, om du inte får raka kolumner, välja ett teckensnitt där varje tecken tar upp lika stor plats så som t ex Fixedsys, Normal, Storlek 9 eller Courier New, Normal, Storlek 10 eller Lucida Console, Normal, Storlek 10.", MsgBoxStyle.Information, "Val av exportfil")
             End If
         ElseIf exportfil = "notepad.exe" Then
-            a = MsgBox("Listor, utdrag och rapporter exporteras nu till Anteckningar (NotePad). Du kan också välja att exportera till Bokis Express eget visningsprogram, BokisPad Express. Vill du välja BokisPad Express?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Val av exportfil")
-            If a = MsgBoxResult.Cancel Then Exit Sub
-            If a = MsgBoxResult.Yes Then
+            svar = MsgBox("Listor, utdrag och rapporter exporteras nu till Anteckningar (NotePad). Du kan också välja att exportera till Bokis Express eget visningsprogram, BokisPad Express. Vill du välja BokisPad Express?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Val av exportfil")
+            If svar = MsgBoxResult.Cancel Then Exit Sub
+            If svar = MsgBoxResult.Yes Then
                 exportfil = "bokispad.exe"
                 MsgBox("Du har valt BokisPad Express.", MsgBoxStyle.Information, "Val av exportfil")
             End If
@@ -141,7 +141,7 @@ Fel:
     End Sub
     Private Sub EgenRapportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EgenRapportToolStripMenuItem.Click
         Dim a As Short
-        Dim c As MsgBoxResult
+        Dim svar As MsgBoxResult
         Dim fil As String
         On Error GoTo Fel
         ' verifikationsnummer is the next number to assign, so 1 means no voucher has been posted.
@@ -164,8 +164,8 @@ Fel:
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
         fil = SaveFileDialog1.FileName
         If My.Computer.FileSystem.FileExists(SaveFileDialog1.FileName) Then
-            c = MsgBox("Filen finns redan. Allt som sparats i filen försvinner om du ersätter den. Vill du ersätta den?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo, "Spara som...")
-            If c = MsgBoxResult.No Then
+            svar = MsgBox("Filen finns redan. Allt som sparats i filen försvinner om du ersätter den. Vill du ersätta den?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo, "Spara som...")
+            If svar = MsgBoxResult.No Then
                 ' This asks again until a name that does not exist yet is chosen. Cancel leaves
                 ' without writing anything.
                 Do
@@ -175,7 +175,7 @@ Fel:
                 Loop Until My.Computer.FileSystem.FileExists(SaveFileDialog1.FileName) = False
                 fil = SaveFileDialog1.FileName
                 EgenRapport(fil)
-            ElseIf c = MsgBoxResult.Yes Then
+            ElseIf svar = MsgBoxResult.Yes Then
                 EgenRapport(fil)
             End If
         Else
@@ -214,13 +214,13 @@ Fel:
         ResultatrapportNy()
         Cursor = Cursors.Default
     End Sub
-    Private Sub Guide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GuideToolStripMenuItem.Click
+    Private Sub GuideToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GuideToolStripMenuItem.Click
         Button3_Click(sender, e)
     End Sub
     Private Sub LicenseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LicenseToolStripMenuItem.Click
         System.Diagnostics.Process.Start("http://www.bokforing.example/mail.php")
     End Sub
-    Private Sub RensaKontolistanToolStripMenuItem10_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RensaKontolistanToolStripMenuItem.Click
+    Private Sub RensaKontolistanToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RensaKontolistanToolStripMenuItem.Click
         ' Deklarera variabler
         Dim Svar As MsgBoxResult
         Dim a, b, c As Integer

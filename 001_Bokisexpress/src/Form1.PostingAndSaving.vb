@@ -102,7 +102,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub ÖppnaNyBokföringToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NyBokföringToolStripMenuItem.Click
+    Private Sub NyBokföringToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NyBokföringToolStripMenuItem.Click
         BokNy()
         Cursor = Cursors.Default
     End Sub
@@ -111,29 +111,29 @@ Partial Public Class Form1
         MsgBox("All bokföring sparas direkt i den öppnade bokföringsboken. Bokföringsboken kan sparas under att annat namn. Välj då Spara bokföring som... ", vbInformation, "Meddelande")
     End Sub
 
-    Private Sub SparaBokföringenSomToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SparaBokföringSomToolStripMenuItem.Click
-        Dim b As Boolean = False ' True means no bok file was properly connected to FileNum 
-        Dim hjbokfil, kjbokfil As String
-        Dim olduk As MsgBoxResult
+    Private Sub SparaBokföringSomToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SparaBokföringSomToolStripMenuItem.Click
+        Dim ingenBokfil As Boolean = False ' True means no bok file was properly connected to FileNum 
+        Dim bokfilOld, importfil As String
+        Dim ersättSvar As MsgBoxResult
         ' Indexed by account number, so it must reach 10000.
-        Dim noname(10000) As Object, loc As Integer
-        Dim jkonto1 As Double
-        Dim i, falet, icfil, lasted, stampa As Integer
-        hjbokfil = bokfil
-        If bokfil = "" Then b = True
-        ' Any runtime error below jumps to L0, which ends the program.
-        On Error GoTo L0
+        Dim nollkontonamn(10000) As Object, fillangd As Integer
+        Dim summa As Double
+        Dim i, kontonr, importnr, postnr, mallkonto As Integer
+        bokfilOld = bokfil
+        If bokfil = "" Then ingenBokfil = True
+        ' Any runtime error below jumps to Fel, which ends the program.
+        On Error GoTo Fel
         SaveFileDialog1.FileName = ""
         SaveFileDialog1.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
         If SaveFileDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
         bokfil = SaveFileDialog1.FileName
-        If bokfil = hjbokfil Then
+        If bokfil = bokfilOld Then
             MsgBox("Bokföringsboken är redan sparad med detta namn.", vbInformation, "Meddelande")
             Exit Sub
         End If
         If My.Computer.FileSystem.FileExists(SaveFileDialog1.FileName) = True Then
-            olduk = MsgBox("Bokföringsboken finns redan. Allt som sparats i bokföringsboken försvinner om du ersätter den. Vill du ersätta den?", vbCritical + MsgBoxStyle.YesNo, "Spara som...")
-            If olduk = MsgBoxResult.No Then
+            ersättSvar = MsgBox("Bokföringsboken finns redan. Allt som sparats i bokföringsboken försvinner om du ersätter den. Vill du ersätta den?", vbCritical + MsgBoxStyle.YesNo, "Spara som...")
+            If ersättSvar = MsgBoxResult.No Then
                 ' Repeats until the user picks a name that does not exist yet, or cancels.
                 Do
                     SaveFileDialog1.InitialDirectory = Mid(bokfil, 1, InStrRev(bokfil, "\"))
@@ -143,18 +143,18 @@ Partial Public Class Form1
                 bokfil = SaveFileDialog1.FileName
                 ' With no previous ledger a new file is written. Otherwise the open ledger is
                 ' copied to the new name.
-                If hjbokfil = "" Then BokPut(bokfil)
-                If bokfil <> hjbokfil And b = False Then DoFileCopy(hjbokfil, bokfil)
-            ElseIf olduk = MsgBoxResult.Yes Then
-                If hjbokfil = "" Then BokPut(bokfil)
-                If bokfil <> hjbokfil And b = False Then DoFileCopy(hjbokfil, bokfil)
+                If bokfilOld = "" Then BokPut(bokfil)
+                If bokfil <> bokfilOld And ingenBokfil = False Then DoFileCopy(bokfilOld, bokfil)
+            ElseIf ersättSvar = MsgBoxResult.Yes Then
+                If bokfilOld = "" Then BokPut(bokfil)
+                If bokfil <> bokfilOld And ingenBokfil = False Then DoFileCopy(bokfilOld, bokfil)
             End If
         Else
-            If hjbokfil = "" Then BokPut(bokfil)
-            If bokfil <> hjbokfil And b = False Then DoFileCopy(hjbokfil, bokfil)
+            If bokfilOld = "" Then BokPut(bokfil)
+            If bokfil <> bokfilOld And ingenBokfil = False Then DoFileCopy(bokfilOld, bokfil)
         End If
         ' Import or chart setup is offered only when no ledger file was open before.
-        If b Then
+        If ingenBokfil Then
             Me.Cursor = Cursors.Default
             Dim hjsvar As MsgBoxResult
             hjsvar = MsgBox("Kontoplan, balanser och snabbkonteringar kan importeras från en annan bokföringsbok som väljs i nästa steg. Vill du välja en bokföringsbok att importera från?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Import")
@@ -163,9 +163,9 @@ Partial Public Class Form1
                 OpenFileDialog1.FileName = ""
                 OpenFileDialog1.InitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyDocuments
                 If OpenFileDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
-                kjbokfil = OpenFileDialog1.FileName
-                If IO.File.Exists(kjbokfil) Then IO.File.SetAttributes(kjbokfil, IO.FileAttributes.Normal)
-                If kjbokfil = bokfil Then
+                importfil = OpenFileDialog1.FileName
+                If IO.File.Exists(importfil) Then IO.File.SetAttributes(importfil, IO.FileAttributes.Normal)
+                If importfil = bokfil Then
                     MsgBox("Du kan inte importera från samma bokföringsbok som du importerar till. Importen avbryts.", vbCritical, "Felmeddelande")
                     Exit Sub
                 End If
@@ -174,19 +174,19 @@ Partial Public Class Form1
                 ' and written at its own numbers: 1 header, 2 verksamhet, 3–12 quick entries, 21
                 ' komplettering, and 1000–10000 accounts.
                 FileClose(FileNum)
-                loc = Len(verksamhet)
-                FileOpen(FileNum, bokfil, OpenMode.Random, , , loc)
-                icfil = FreeFile()
+                fillangd = Len(verksamhet)
+                FileOpen(FileNum, bokfil, OpenMode.Random, , , fillangd)
+                importnr = FreeFile()
                 ' importera från gammal bokföringsbok.
-                FileOpen(icfil, kjbokfil, OpenMode.Random, , , loc)
-                FileGet(icfil, program, 1)
+                FileOpen(importnr, importfil, OpenMode.Random, , , fillangd)
+                FileGet(importnr, program, 1)
                 ' A source file whose header does not start with "Bokis" ends the program; control
                 ' never returns here.
                 If Mid(program.namn, 1, 5) <> "Bokis" Then
                     MsgBox("Filen programmet försöker öppna är ingen bokföringsbok. Av säkerhetsskäl avbryts programkörningen.", vbCritical, "Varning")
                     End
                 End If
-                FileGet(icfil, verksamhet, 2)
+                FileGet(importnr, verksamhet, 2)
                 ' DateString is "MM-dd-yyyy", so Mid(…, 9, 2) gives the two-digit year. The new
                 ' ledger's fiscal year becomes YY0101–YY1231 of the current year, whatever the
                 ' source ledger held.
@@ -194,32 +194,32 @@ Partial Public Class Form1
                 verksamhet.slutdatum = (Mid(DateString, 9, 2) + "1231")
                 FilePut(FileNum, verksamhet, 2)
                 FileClose(FileNum)
-                FileClose(icfil)
+                FileClose(importnr)
                 ' komplettering
-                loc = Len(komplettering)
-                FileOpen(icfil, kjbokfil, OpenMode.Random, , , loc)
-                FileGet(icfil, komplettering, 21)
-                FileOpen(FileNum, bokfil, OpenMode.Random, , , loc)
+                fillangd = Len(komplettering)
+                FileOpen(importnr, importfil, OpenMode.Random, , , fillangd)
+                FileGet(importnr, komplettering, 21)
+                FileOpen(FileNum, bokfil, OpenMode.Random, , , fillangd)
                 FilePut(FileNum, komplettering, 21)
                 FileClose(FileNum)
-                FileClose(icfil)
+                FileClose(importnr)
                 ' kontoplan
-                loc = Len(konto(1000))
-                FileOpen(FileNum, bokfil, OpenMode.Random, , , loc)
-                FileOpen(icfil, kjbokfil, OpenMode.Random, , , loc)
+                fillangd = Len(konto(1000))
+                FileOpen(FileNum, bokfil, OpenMode.Random, , , fillangd)
+                FileOpen(importnr, importfil, OpenMode.Random, , , fillangd)
                 ' Record 10000 acts as a marker. A value of 0.5 or less ends the whole program
                 ' instead of only stopping the import.
-                FileGet(icfil, konto(10000), 10000)
+                FileGet(importnr, konto(10000), 10000)
                 If konto(10000).akt_saldo <= 0.5 Then
-                    FileClose(icfil)
+                    FileClose(importnr)
                     MsgBox("Det går inte att importera kontoplanen eftersom bokföringsboken du vill importera från använder kontoplan BAS 96 eller tidigare. Av säkerhetsskäl avslutas programmet.", vbExclamation, "Felmeddelande")
                     End
                 End If
                 For i = 1000 To 9999
-                    FileGet(icfil, konto(i), i)
+                    FileGet(importnr, konto(i), i)
                     If System.Math.Abs(konto(i).akt_saldo) < 0.001 Then
                         ' Nollställ balanser till 0 i nya boken
-                        noname(i) = konto(i).namn
+                        nollkontonamn(i) = konto(i).namn
                         konto(i).namn = " "
                         konto(i).ing_saldo = 0
                     Else
@@ -231,42 +231,42 @@ Partial Public Class Form1
                     End If
                     FilePut(FileNum, konto(i), i)
                 Next i
-                jkonto1 = 0
-                For falet = 1000 To 2999
-                    jkonto1 = jkonto1 + konto(falet).ing_saldo
+                summa = 0
+                For kontonr = 1000 To 2999
+                    summa = summa + konto(kontonr).ing_saldo
                 Next
-                If System.Math.Abs(jkonto1) > 0.001 Then MsgBox("Importfilens utgående balanser bokförs som ingående balanser i den nya bokföringsboken. Dessa behöver uppdateras vilket görs under menyvalet Huvudbok.", vbInformation, "Meddelande")
-                FileClose(icfil)
+                If System.Math.Abs(summa) > 0.001 Then MsgBox("Importfilens utgående balanser bokförs som ingående balanser i den nya bokföringsboken. Dessa behöver uppdateras vilket görs under menyvalet Huvudbok.", vbInformation, "Meddelande")
+                FileClose(importnr)
                 UpdateComboBoxes()
                 konto(10000).namn = ""
                 FileClose(FileNum)
-                loc = Len(verifikation)
-                FileOpen(FileNum, bokfil, OpenMode.Random, , , loc)
-                FileOpen(icfil, kjbokfil, OpenMode.Random, , , loc)
+                fillangd = Len(verifikation)
+                FileOpen(FileNum, bokfil, OpenMode.Random, , , fillangd)
+                FileOpen(importnr, importfil, OpenMode.Random, , , fillangd)
                 For f As Integer = 65 To 74
-                    lasted = f - 62
-                    FileGet(icfil, autoverifikation, lasted)
+                    postnr = f - 62
+                    FileGet(importnr, autoverifikation, postnr)
                     For i = 0 To 9
-                        stampa = autoverifikation.konto(i)
-                        If stampa <> 0 And Trim(noname(stampa)) <> "" Then
+                        mallkonto = autoverifikation.konto(i)
+                        If mallkonto <> 0 And Trim(nollkontonamn(mallkonto)) <> "" Then
                             FileClose(FileNum)
-                            loc = Len(konto(1000))
-                            FileOpen(FileNum, bokfil, OpenMode.Random, , , loc)
-                            FileGet(FileNum, konto(stampa), stampa)
-                            konto(stampa).namn = Trim(noname(stampa))
-                            FilePut(FileNum, konto(stampa), stampa)
+                            fillangd = Len(konto(1000))
+                            FileOpen(FileNum, bokfil, OpenMode.Random, , , fillangd)
+                            FileGet(FileNum, konto(mallkonto), mallkonto)
+                            konto(mallkonto).namn = Trim(nollkontonamn(mallkonto))
+                            FilePut(FileNum, konto(mallkonto), mallkonto)
                             FileClose(FileNum)
-                            loc = Len(verifikation)
-                            FileOpen(FileNum, bokfil, OpenMode.Random, , , loc)
-                            noname(stampa) = ""
+                            fillangd = Len(verifikation)
+                            FileOpen(FileNum, bokfil, OpenMode.Random, , , fillangd)
+                            nollkontonamn(mallkonto) = ""
                         End If
                     Next i
                     ' An unnamed quick entry gets its index "0".."9" as its menu text.
                     If Trim(autoverifikation.text) = "" Then autoverifikation.text = Val(f - 65).ToString()
-                    FilePut(FileNum, autoverifikation, lasted)
+                    FilePut(FileNum, autoverifikation, postnr)
                 Next f
-                If IO.File.Exists(kjbokfil) Then IO.File.SetAttributes(kjbokfil, IO.FileAttributes.ReadOnly)
-                FileClose(icfil)
+                If IO.File.Exists(importfil) Then IO.File.SetAttributes(importfil, IO.FileAttributes.ReadOnly)
+                FileClose(importnr)
                 ' snabbkonteringarnas namn i menyn
                 For i = 0 To 9
                     FileGet(FileNum, autoverifikation, i + 3)
@@ -284,7 +284,7 @@ Partial Public Class Form1
             Label7.Text = ""
         End If
         Exit Sub
-L0:
+Fel:
         MsgBox("Ett allvarligt undantagsfel uppstod då du försökte spara bokföringsboken eller vid importering. Av säkerhetsskäl avslutas programmet", vbCritical, "Felmeddelande")
         End
     End Sub

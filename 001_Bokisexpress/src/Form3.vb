@@ -14,17 +14,17 @@ Public Class Form3
             sumdeb = sumdeb + konto(i).ing_saldo
         Next
         If Math.Abs(sumdeb) > 0.001 Then MsgBox("Debetsumman är inte lika med kreditsumman! De ingående saldona är fel!", MsgBoxStyle.Exclamation, "Felmeddelande")
-        Dim summa As Double = 0.0#
-        Dim sumtill As Double = 0.0#
+        Dim summatillgangar As Double = 0.0#
+        Dim summaskuldereget As Double = 0.0#
         For i = 1000 To 1999
-            summa = summa + konto(i).ing_saldo
+            summatillgangar = summatillgangar + konto(i).ing_saldo
         Next
         For i = 2000 To 2999
-            sumtill = sumtill + konto(i).ing_saldo
+            summaskuldereget = summaskuldereget + konto(i).ing_saldo
         Next
         ' Compares assets 1000-1999 with liabilities and equity 2000-2999 by size, because the two
         ' groups carry opposite signs.
-        If Math.Abs(Math.Abs(summa) - Math.Abs(sumtill)) > 0.001 Then MsgBox("Tillgångarna är inte lika stora som summan av skulder och eget kapital! " & _
+        If Math.Abs(Math.Abs(summatillgangar) - Math.Abs(summaskuldereget)) > 0.001 Then MsgBox("Tillgångarna är inte lika stora som summan av skulder och eget kapital! " & _
                                                  "Om saldona importerats är de förra årets utgående saldon och måste då justeras för förra årets resultat. " & _
                                                  "Öka eller minska ingående saldo för årets egna kapital beroende på förra årets resultat.", _
                                                            MsgBoxStyle.Exclamation, "Felmeddelande")
@@ -140,14 +140,14 @@ Badinput:
     ''' </summary>
     Private Sub ComboBox1_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ComboBox1.KeyUp
         If ComboBox1.Text = "" Then Exit Sub
-        Dim tempstring As String = Trim(ComboBox1.Text)
+        Dim typedText As String = Trim(ComboBox1.Text)
         If e.KeyValue = Keys.Back Or e.KeyValue = Keys.Delete Then Exit Sub
         Dim i As Integer
         For i = 1000 To 2999
             If Mid(i.ToString, 1, Len(Me.ComboBox1.Text)) = Me.ComboBox1.Text And (Trim(konto(i).namn)) <> "" Then
                 Me.ComboBox1.Text = i.ToString & " " & Trim(konto(i).namn)
-                Me.ComboBox1.SelectionLength = Len(Trim(Me.ComboBox1.Text)) - Len((tempstring))
-                Me.ComboBox1.SelectionStart = Len(tempstring)
+                Me.ComboBox1.SelectionLength = Len(Trim(Me.ComboBox1.Text)) - Len((typedText))
+                Me.ComboBox1.SelectionStart = Len(typedText)
                 Exit For
             End If
         Next

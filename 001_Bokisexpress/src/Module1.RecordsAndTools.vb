@@ -55,23 +55,23 @@ Partial Module Module1
     ''' </summary>
     Public Function Snabbkontering(ByRef sknr As Integer) As Boolean
         Dim t1 As New verifikationsinfo 'Behövs pga oväntat problem.
-        Dim t2 As Short
-        Dim t3, t4 As Integer
-        Dim str1 As Object = "" 'Namn på textfil
+        Dim rad As Short
+        Dim kontonr, kontorad As Integer
+        Dim kontotext As Object = "" 'Kontonummer som text
         Dim Korrekt As Boolean = True
 
         'Spara pågående kontering som snabbkontering
-        Dim StartTmp As Boolean = False
-        If Trim(Form1.TextBox3.Text) <> "" Then StartTmp = True 'Textvalidering
-        t2 = 0
+        Dim Ifyllt As Boolean = False
+        If Trim(Form1.TextBox3.Text) <> "" Then Ifyllt = True 'Textvalidering
+        rad = 0
         ' Scans the ten rows and stops at the first one with text in it.
-        Do Until StartTmp = True
-            If Trim(Form1.myComboBoxArray(t2).Text) <> "" Then StartTmp = True
-            If Trim(Form1.myTextBoxArray(t2).Text) <> "" Then StartTmp = True
-            t2 = t2 + 1
-            If t2 = 10 Then Exit Do
+        Do Until Ifyllt = True
+            If Trim(Form1.myComboBoxArray(rad).Text) <> "" Then Ifyllt = True
+            If Trim(Form1.myTextBoxArray(rad).Text) <> "" Then Ifyllt = True
+            rad = rad + 1
+            If rad = 10 Then Exit Do
         Loop
-        If StartTmp = True Then
+        If Ifyllt = True Then
             If MsgBox("Ska ifyllda fält sparas som snabbkontering?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Snabbkontering") = MsgBoxResult.No Then
                 Korrekt = False : Exit Function
             End If
@@ -81,27 +81,27 @@ Partial Module Module1
                 MsgBox("Beskrivande text saknas.", MsgBoxStyle.Critical, "Felmeddelande")
                 Form1.TextBox3.Focus() : Korrekt = False : Exit Function
             End If
-            t2 = 0
-            Do Until t2 = 10
-                If Form1.myComboBoxArray(t2).Text <> "" Then
-                    If Not KontoOK(Form1.myComboBoxArray(t2).Text) Then
-                        Form1.myComboBoxArray(t2).Focus() : Korrekt = False : Exit Function
+            rad = 0
+            Do Until rad = 10
+                If Form1.myComboBoxArray(rad).Text <> "" Then
+                    If Not KontoOK(Form1.myComboBoxArray(rad).Text) Then
+                        Form1.myComboBoxArray(rad).Focus() : Korrekt = False : Exit Function
                     End If
                 End If
                 ' Rewrites the amount in the two-decimal format. A zero amount comes back as "0,00
                 ' " with a trailing space and is then cleared.
-                Form1.myTextBoxArray(t2).Text = ValToSal(SalToVal(Form1.myTextBoxArray(t2).Text), "#######0.00")
-                If Form1.myTextBoxArray(t2).Text = ("0,00" & " ") Then Form1.myTextBoxArray(t2).Text = ""
-                t2 = t2 + 1
+                Form1.myTextBoxArray(rad).Text = ValToSal(SalToVal(Form1.myTextBoxArray(rad).Text), "#######0.00")
+                If Form1.myTextBoxArray(rad).Text = ("0,00" & " ") Then Form1.myTextBoxArray(rad).Text = ""
+                rad = rad + 1
             Loop
 
             autoverifikation.text = Trim(Form1.TextBox3.Text)
-            t2 = 0
-            Do Until t2 = 10
+            rad = 0
+            Do Until rad = 10
                 ' Val reads only the leading digits, so "1910 KASSA" gives 1910.
-                autoverifikation.konto(t2) = CShort(Val(Trim(Mid(Form1.myComboBoxArray(t2).Text, 1, 5))))
-                autoverifikation.belopp(t2) = SalToVal(Trim(Form1.myTextBoxArray(t2).Text))
-                t2 = t2 + 1
+                autoverifikation.konto(rad) = CShort(Val(Trim(Mid(Form1.myComboBoxArray(rad).Text, 1, 5))))
+                autoverifikation.belopp(rad) = SalToVal(Trim(Form1.myTextBoxArray(rad).Text))
+                rad = rad + 1
             Loop
 
             'Kontona sparas i bokfilen.
@@ -111,18 +111,18 @@ Partial Module Module1
             ' before writing.
             FileNum = FreeFile()
             FileOpen(FileNum, bokfil, OpenMode.Random, , , Len(konto(1000)))
-            t4 = 0
-            Do Until t4 = 10
+            kontorad = 0
+            Do Until kontorad = 10
                 ' Only rows with an amount above 0.001 in magnitude write their account record.
-                If Form1.myTextBoxArray(t4).Text <> "" And Math.Abs(Value(Form1.myTextBoxArray(t4).Text)) > 0.001 Then
-                    t3 = CInt(Val(Mid(Form1.myComboBoxArray(t4).Text, 1, 5)))
+                If Form1.myTextBoxArray(kontorad).Text <> "" And Math.Abs(Value(Form1.myTextBoxArray(kontorad).Text)) > 0.001 Then
+                    kontonr = CInt(Val(Mid(Form1.myComboBoxArray(kontorad).Text, 1, 5)))
                     ' Mid from character 5 on a four-digit account: "1910 KASSA" gives " KASSA",
                     ' which is trimmed to "KASSA".
-                    konto(t3).namn = Trim(Mid(Form1.myComboBoxArray(t4).Text, 5))
-                    konto(t3).akt_saldo = konto(t3).akt_saldo
-                    FilePut(FileNum, konto(t3), t3)
+                    konto(kontonr).namn = Trim(Mid(Form1.myComboBoxArray(kontorad).Text, 5))
+                    konto(kontonr).akt_saldo = konto(kontonr).akt_saldo
+                    FilePut(FileNum, konto(kontonr), kontonr)
                 End If
-                t4 = t4 + 1
+                kontorad = kontorad + 1
             Loop
             FileClose(FileNum)
             UpdateComboBoxes()
@@ -139,21 +139,21 @@ Partial Module Module1
             ' A stored text equal to the template number leaves the description box unchanged.
             If Trim(autoverifikation.text) <> CStr(sknr) Then Form1.TextBox3.Text = Trim(autoverifikation.text)
 
-            t2 = 0
-            Do Until t2 = 10
-                Form1.myComboBoxArray(t2).Text = Trim(Str(autoverifikation.konto(t2)))
-                str1 = Trim(Str(autoverifikation.konto(t2)))
-                Form1.myComboBoxArray(t2).Text = str1 + " " + Trim(konto(Val(str1)).namn)
-                If str1 >= "1000" And str1 <= 9999 Then
-                    If Trim(konto(CInt(str1)).namn) = "" Then
-                        MsgBox("Konto " + str1 + " saknar beskrivande text. Det kan bero på att kontot inte tagits med vid importen då det haft saldo noll. Skriv till text om du vill använda det eller använd ett annat konto. Om du använder ett annat konto kan du spara snabbkonteringen på nytt.", MsgBoxStyle.Information, "Meddelande")
+            rad = 0
+            Do Until rad = 10
+                Form1.myComboBoxArray(rad).Text = Trim(Str(autoverifikation.konto(rad)))
+                kontotext = Trim(Str(autoverifikation.konto(rad)))
+                Form1.myComboBoxArray(rad).Text = kontotext + " " + Trim(konto(Val(kontotext)).namn)
+                If kontotext >= "1000" And kontotext <= 9999 Then
+                    If Trim(konto(CInt(kontotext)).namn) = "" Then
+                        MsgBox("Konto " + kontotext + " saknar beskrivande text. Det kan bero på att kontot inte tagits med vid importen då det haft saldo noll. Skriv till text om du vill använda det eller använd ett annat konto. Om du använder ett annat konto kan du spara snabbkonteringen på nytt.", MsgBoxStyle.Information, "Meddelande")
                     End If
                 End If
-                Form1.myTextBoxArray(t2).Text = ValToSal(SalToVal(Str(autoverifikation.belopp(t2))), "#######0.00")
+                Form1.myTextBoxArray(rad).Text = ValToSal(SalToVal(Str(autoverifikation.belopp(rad))), "#######0.00")
                 ' Account 0 and a zero amount mark an unused row, which is shown blank.
-                If Trim(Form1.myComboBoxArray(t2).Text) = "0" Then Form1.myComboBoxArray(t2).Text = ""
-                If Form1.myTextBoxArray(t2).Text = ("0,00" & " ") Then Form1.myTextBoxArray(t2).Text = ""
-                t2 = t2 + 1
+                If Trim(Form1.myComboBoxArray(rad).Text) = "0" Then Form1.myComboBoxArray(rad).Text = ""
+                If Form1.myTextBoxArray(rad).Text = ("0,00" & " ") Then Form1.myTextBoxArray(rad).Text = ""
+                rad = rad + 1
             Loop
 
         End If

@@ -6,13 +6,13 @@ Partial Module Module1
    ''' 9000-9999 net to zero.
    ''' </summary>
    Public Sub ResultatrapportNy()
-      Dim rad As Short
+      Dim kontonr As Short
       Dim BOKFÖRT_RESULTAT As Double
       Dim REDOVISAT_RESULTAT As Double
       Dim utfil As Integer
 
 
-      rad = 0
+      kontonr = 0
 
       On Error GoTo 999
 
@@ -54,23 +54,23 @@ Partial Module Module1
 
          PrintLine(utfil, TAB(4), "FÖRSÄLJNING OCH UTFÖRT ARBETE SAMT ÖVRIGA INTÄKTER")
          REDOVISAT_RESULTAT = 0
-         For rad = 3000 To 3199
+         For kontonr = 3000 To 3199
             ' An account counts as unused, and is skipped, when its trimmed name equals the name
             ' held at konto(10000). konto must therefore reach index 10000. Every loop below uses
             ' the same test.
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
                ' Balances are negated for display. An account with akt_saldo -50000 prints as
                ' 50000.00, and one with 12000 prints as -12000.00.
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
-         For rad = 3500 To 3999
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         Next kontonr
+         For kontonr = 3500 To 3999
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
+         Next kontonr
 
          PrintLine(utfil, TAB(4), "SUMMA", TAB(57), RFormat(REDOVISAT_RESULTAT))
          PrintLine(utfil)
@@ -80,24 +80,24 @@ Partial Module Module1
          REDOVISAT_RESULTAT = 0
          ' 3200-3499 are cut out of the 3000-3999 block above and reported on their own. If one
          ' range changes, the other must change too, or accounts are counted twice or dropped.
-         For rad = 3200 To 3499
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         For kontonr = 3200 To 3499
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
+         Next kontonr
          PrintLine(utfil, TAB(4), "SUMMA", TAB(57), RFormat(REDOVISAT_RESULTAT))
          PrintLine(utfil)
          BOKFÖRT_RESULTAT += REDOVISAT_RESULTAT
 
          PrintLine(utfil, TAB(4), "RÄNTEINTÄKTER M M")
          REDOVISAT_RESULTAT = 0
-         For rad = 8300 To 8399
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         For kontonr = 8300 To 8399
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
+         Next kontonr
          PrintLine(utfil, TAB(4), "SUMMA", TAB(57), RFormat(REDOVISAT_RESULTAT))
          PrintLine(utfil)
          BOKFÖRT_RESULTAT += REDOVISAT_RESULTAT
@@ -106,18 +106,18 @@ Partial Module Module1
          PrintLine(utfil)
          PrintLine(utfil, TAB(4), "VAROR OCH LEGOARBETEN")
          REDOVISAT_RESULTAT = 0
-         For rad = 4000 To 4699
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         For kontonr = 4000 To 4699
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
-         For rad = 4900 To 4999
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         Next kontonr
+         For kontonr = 4900 To 4999
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
+         Next kontonr
          PrintLine(utfil, TAB(4), "SUMMA", TAB(57), RFormat(REDOVISAT_RESULTAT))
          PrintLine(utfil)
          BOKFÖRT_RESULTAT += REDOVISAT_RESULTAT
@@ -126,36 +126,36 @@ Partial Module Module1
          PrintLine(utfil, TAB(4), "ÖVRIGA EXTERNA KOSTNADER")
          REDOVISAT_RESULTAT = 0
          ' 4700-4899 lie between the two goods ranges but belong here, as do 7900-7979 below.
-         For rad = 4700 To 4899
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         For kontonr = 4700 To 4899
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
-         For rad = 5000 To 6999
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         Next kontonr
+         For kontonr = 5000 To 6999
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
-         For rad = 7900 To 7979
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         Next kontonr
+         For kontonr = 7900 To 7979
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
+         Next kontonr
          PrintLine(utfil, TAB(4), "SUMMA", TAB(57), RFormat(REDOVISAT_RESULTAT))
          PrintLine(utfil)
          BOKFÖRT_RESULTAT += REDOVISAT_RESULTAT
 
          PrintLine(utfil, TAB(4), "ANSTÄLLD PERSONAL")
          REDOVISAT_RESULTAT = 0
-         For rad = 7000 To 7699
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         For kontonr = 7000 To 7699
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
+         Next kontonr
          PrintLine(utfil, TAB(4), "SUMMA", TAB(57), RFormat(REDOVISAT_RESULTAT))
          PrintLine(utfil)
          BOKFÖRT_RESULTAT += REDOVISAT_RESULTAT
@@ -163,24 +163,24 @@ Partial Module Module1
          PrintLine(utfil, TAB(4), "RÄNTEKOSTNADER M M")
          REDOVISAT_RESULTAT = 0
          ' 7980-7999 are split off from 7900-7979, which go to external costs.
-         For rad = 7980 To 7999
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         For kontonr = 7980 To 7999
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
-         For rad = 8000 To 8299
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         Next kontonr
+         For kontonr = 8000 To 8299
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
-         For rad = 8400 To 8799
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         Next kontonr
+         For kontonr = 8400 To 8799
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
+         Next kontonr
          PrintLine(utfil, TAB(4), "SUMMA", TAB(57), RFormat(REDOVISAT_RESULTAT))
          PrintLine(utfil)
          BOKFÖRT_RESULTAT += REDOVISAT_RESULTAT
@@ -190,36 +190,36 @@ Partial Module Module1
          PrintLine(utfil)
          PrintLine(utfil, TAB(4), "AVSKRIVNINGAR OCH NEDSKRIVNINGAR")
          REDOVISAT_RESULTAT = 0
-         For rad = 7700 To 7899
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         For kontonr = 7700 To 7899
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
+         Next kontonr
          PrintLine(utfil, TAB(4), "SUMMA", TAB(57), RFormat(REDOVISAT_RESULTAT))
          PrintLine(utfil)
          BOKFÖRT_RESULTAT += REDOVISAT_RESULTAT
 
          PrintLine(utfil, TAB(4), "BOKSLUTSDISPOSITIONER")
          REDOVISAT_RESULTAT = 0
-         For rad = 8800 To 8899
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         For kontonr = 8800 To 8899
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
+         Next kontonr
          PrintLine(utfil, TAB(4), "SUMMA", TAB(57), RFormat(REDOVISAT_RESULTAT))
          PrintLine(utfil)
          BOKFÖRT_RESULTAT += REDOVISAT_RESULTAT
 
          PrintLine(utfil, TAB(4), "SKATTER")
          REDOVISAT_RESULTAT = 0
-         For rad = 8900 To 8989
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(-1 * konto(rad).akt_saldo))
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         For kontonr = 8900 To 8989
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(-1 * konto(kontonr).akt_saldo))
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
+         Next kontonr
          PrintLine(utfil, TAB(4), "SUMMA", TAB(57), RFormat(REDOVISAT_RESULTAT))
          PrintLine(utfil)
          BOKFÖRT_RESULTAT += REDOVISAT_RESULTAT
@@ -227,21 +227,21 @@ Partial Module Module1
          REDOVISAT_RESULTAT = 0
          ' This first pass only measures 8990-8999 without printing. The section is written only
          ' when their net exceeds 0.001.
-         For rad = 8990 To 8999
-            If Trim(konto(rad).namn) <> konto(10000).namn Then
-               REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+         For kontonr = 8990 To 8999
+            If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+               REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
             End If
-         Next rad
+         Next kontonr
 
          If Math.Abs(REDOVISAT_RESULTAT) > 0.001 Then
             PrintLine(utfil, TAB(4), "BOKFÖRT RESULTAT")
             REDOVISAT_RESULTAT = 0
-            For rad = 8990 To 8999
-               If Trim(konto(rad).namn) <> konto(10000).namn Then
-                  PrintLine(utfil, TAB(6), Str(rad) & " " & konto(rad).namn, TAB(43), RFormat(konto(rad).akt_saldo))
-                  REDOVISAT_RESULTAT -= 1 * konto(rad).akt_saldo
+            For kontonr = 8990 To 8999
+               If Trim(konto(kontonr).namn) <> konto(10000).namn Then
+                  PrintLine(utfil, TAB(6), Str(kontonr) & " " & konto(kontonr).namn, TAB(43), RFormat(konto(kontonr).akt_saldo))
+                  REDOVISAT_RESULTAT -= 1 * konto(kontonr).akt_saldo
                End If
-            Next rad
+            Next kontonr
             PrintLine(utfil, TAB(4), "SUMMA", TAB(57), RFormat(Math.Abs(REDOVISAT_RESULTAT)))
             PrintLine(utfil)
             BOKFÖRT_RESULTAT += REDOVISAT_RESULTAT

@@ -256,11 +256,11 @@ Fel:
         FileNum = FreeFile()
         FileOpen(FileNum, bokfil, OpenMode.Random, , , Len(verifikation))
 
-        Dim AA As Object
-        For AA = first To verifikationsnummer - 1
+        Dim vernr As Object
+        For vernr = first To verifikationsnummer - 1
 
-            FileGet(FileNum, verifikation, AA + 2290)
-            Print(ver, Tab(2), Trim(AA), Tab(8), String.Format("{0:0#####}", verifikation.datum), Tab(15), verifikation.text)
+            FileGet(FileNum, verifikation, vernr + 2290)
+            Print(ver, Tab(2), Trim(vernr), Tab(8), String.Format("{0:0#####}", verifikation.datum), Tab(15), verifikation.text)
 
             Dim i As Short
             For i = 0 To 9
@@ -303,10 +303,10 @@ Fel:
         PrintLine(konton, Tab(2), "RÄKENSKAPSÅR " & String.Format("{0:0#####}", verksamhet.startdatum) & "-" & String.Format("{0:0#####}", verksamhet.slutdatum))
         PrintLine(konton, Tab(2), New String("-", 68))
 
-        Dim AA As Short
-        For AA = 1000 To 9999
-            If Trim(konto(AA).namn) <> "" Then
-                Print(konton, Tab(2), String.Format("{0:####}", AA) & " " & konto(AA).namn)
+        Dim kontonr As Short
+        For kontonr = 1000 To 9999
+            If Trim(konto(kontonr).namn) <> "" Then
+                Print(konton, Tab(2), String.Format("{0:####}", kontonr) & " " & konto(kontonr).namn)
             End If
         Next
 

@@ -165,7 +165,7 @@ Partial Module Module1
     Public Sub BokGet(ByVal bokfil As String)
         Dim konto1 As Integer
         Dim fillangd As Integer
-        Dim filnamn As Integer
+        Dim recentfil As Integer
 
         Form1.Cursor = Cursors.WaitCursor
 
@@ -198,10 +198,10 @@ Partial Module Module1
             MsgBox("Filen programmet försöker öppna är ingen bokföringsbok. Av säkerhetsskäl avbryts programkörningen.", MsgBoxStyle.Critical, "Varning")
 
             'Rensa recent.txt
-            filnamn = FreeFile()
-            FileOpen(filnamn, applicationdatapath & "\Recent.txt", OpenMode.Output)
-            PrintLine(filnamn, "")
-            FileClose(filnamn)
+            recentfil = FreeFile()
+            FileOpen(recentfil, applicationdatapath & "\Recent.txt", OpenMode.Output)
+            PrintLine(recentfil, "")
+            FileClose(recentfil)
 
             ' End terminates at once, without the usual form closing.
             FileClose(FileNum)
@@ -335,10 +335,10 @@ Partial Module Module1
             SetAttr(applicationdatapath & "\Recent.txt", FileAttribute.Normal)
         End If
 
-        filnamn = FreeFile()
-        FileOpen(filnamn, applicationdatapath & "\Recent.txt", OpenMode.Output)
-        PrintLine(filnamn, bokfil)
-        FileClose(filnamn)
+        recentfil = FreeFile()
+        FileOpen(recentfil, applicationdatapath & "\Recent.txt", OpenMode.Output)
+        PrintLine(recentfil, bokfil)
+        FileClose(recentfil)
 
         UpdateComboBoxes()
 
@@ -390,10 +390,10 @@ bokgeterror:
         MsgBox("Det gick inte att läsa eller skriva i bokföringsboken. Av säkerhetsskäl avslutas nu Bokis Express.", MsgBoxStyle.Critical, "Felmeddelande")
 
         'Rensa recent.txt
-        filnamn = FreeFile()
-        FileOpen(filnamn, applicationdatapath & "\Recent.txt", OpenMode.Output)
-        PrintLine(filnamn, "")
-        FileClose(filnamn)
+        recentfil = FreeFile()
+        FileOpen(recentfil, applicationdatapath & "\Recent.txt", OpenMode.Output)
+        PrintLine(recentfil, "")
+        FileClose(recentfil)
 
         End
 
@@ -406,7 +406,7 @@ bokgeterror:
         Dim h As Integer
         Dim i As Integer
         Dim fillangd As Integer
-        Dim filnamn As Integer
+        Dim recentfil As Integer
 
         Form1.Cursor = Cursors.WaitCursor
 
@@ -520,10 +520,10 @@ bokgeterror:
         If My.Computer.FileSystem.FileExists(applicationdatapath & "\Recent.txt") Then
             SetAttr(applicationdatapath & "\Recent.txt", FileAttribute.Normal)
         End If
-        filnamn = FreeFile()
-        FileOpen(filnamn, applicationdatapath & "\Recent.txt", OpenMode.Output)
-        PrintLine(filnamn, bokfil)
-        FileClose(filnamn)
+        recentfil = FreeFile()
+        FileOpen(recentfil, applicationdatapath & "\Recent.txt", OpenMode.Output)
+        PrintLine(recentfil, bokfil)
+        FileClose(recentfil)
 
         'Ge titel till Form1
 
