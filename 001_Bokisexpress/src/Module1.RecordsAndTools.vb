@@ -54,7 +54,6 @@ Partial Module Module1
     ''' Returns False when the user declines or validation fails.
     ''' </summary>
     Public Function Snabbkontering(ByRef sknr As Integer) As Boolean
-        Dim t1 As New verifikationsinfo 'Behövs pga oväntat problem.
         Dim rad As Short
         Dim kontonr, kontorad As Integer
         Dim kontotext As Object = "" 'Kontonummer som text
@@ -373,9 +372,9 @@ Fel:
 
     Public Sub TextSearch()
         'Söker efter tidigare text som börjar med texten i textboxen och kompletterar.
-        Dim temp As String
+        Dim typedText As String
 
-        temp = Form1.TextBox3.Text
+        typedText = Form1.TextBox3.Text
         Dim i As Integer
 
         ' Searches from the newest entry backwards and stops at the first empty text.
@@ -388,8 +387,8 @@ Fel:
                 Form1.TextBox3.Text = text(i)
                 ' Selects the completed tail so that further typing replaces it. For example,
                 ' typing "Hy" matched to "Hyra lokal" selects 8 characters starting at 2.
-                Form1.TextBox3.SelectionLength = Len(Form1.TextBox3.Text) - Len(temp)
-                Form1.TextBox3.SelectionStart = Len(temp)
+                Form1.TextBox3.SelectionLength = Len(Form1.TextBox3.Text) - Len(typedText)
+                Form1.TextBox3.SelectionStart = Len(typedText)
                 Exit For
             End If
         Next
